@@ -163,7 +163,7 @@ Public Class EasySubtitlesJoiner
                                         ' only that one is queued.
                                         collection = My.Computer.FileSystem.GetFiles(Path.GetDirectoryName(filename), FileIO.SearchOption.SearchTopLevelOnly, "*.srt")
                                         For Each element As String In collection
-                                            If element.Contains(Path.GetFileNameWithoutExtension(filename)) Then
+                                            If Path.GetFileName(element).Contains(Path.GetFileNameWithoutExtension(filename)) Then
                                                 If File.Exists(element) Then
                                                     Dropped.Add(element)
                                                     Exit For
@@ -244,18 +244,18 @@ Public Class EasySubtitlesJoiner
     ''' -&gt; 00:00:02,000" becomes " --&gt; ".
     ''' </summary>
     Function FixSeparator(ByVal lin As String) As String
+        lin = lin.Replace(" - -> ", " --> ")
         lin = lin.Replace(" -> ", " --> ")
         lin = lin.Replace(" - > ", " --> ")
         lin = lin.Replace(" ->> ", " --> ")
         lin = lin.Replace(" -- > ", " --> ")
-        lin = lin.Replace(" - -> ", " --> ")
         lin = lin.Replace(" -->> ", " --> ")
         lin = lin.Replace(" ---> ", " --> ")
         Return lin
     End Function
     ''' <summary>
     ''' Returns the previous row's end time (column 2 of item NewSubtoJoin) plus the given cue time,
-    ''' as "HH:mm:ss:fff". Example: end 00:01:30:500 plus cue 00:00:02,100 gives 00:01:32:600. In
+    ''' as "HH:mm:ss,fff". Example: end 00:01:30,500 plus cue 00:00:02,100 gives 00:01:32,600. In
     ''' manual mode the masked offset is added (plus) or subtracted (minus). Any exception,
     ''' including from Parse, returns the marker "Invalid Time!".
     ''' </summary>
@@ -271,7 +271,7 @@ Public Class EasySubtitlesJoiner
                 Dim tspan1 As New TimeSpan(0, h1, m1, s1, ms1)
                 Dim tspan2 As New TimeSpan(0, h2, m2, s2, ms2)
                 Dim datetmp3 As DateTimeOffset = DateTimeOffset.Parse((tspan1 + tspan2).ToString)
-                Dim GetFromSpan As String = datetmp3.ToString("HH:mm:ss:fff").Trim(" "c)
+                Dim GetFromSpan As String = datetmp3.ToString("HH:mm:ss,fff").Trim(" "c)
                 Return GetFromSpan
             Else
                 Dim h11 As Integer = Val(ListView1.Items(NewSubtoJoin).SubItems(2).Text.Trim(" "c).Substring(0, 2))
@@ -292,10 +292,10 @@ Public Class EasySubtitlesJoiner
                     If NewSubtoJoin > 0 Then
                         Dim tspan3 As New TimeSpan(0, Val(GetMaskedText.Substring(0, 2)), Val(GetMaskedText.Substring(3, 2)), Val(GetMaskedText.Substring(6, 2)), Val(GetMaskedText.Substring(9, 3)))
                         Dim datetmp3 As DateTimeOffset = DateTimeOffset.Parse((tspan1 + tspan2 - tspan3).ToString)
-                        Return datetmp3.ToString("HH:mm:ss:fff").Trim(" "c)
+                        Return datetmp3.ToString("HH:mm:ss,fff").Trim(" "c)
                     Else
                         Dim datetmp3 As DateTimeOffset = DateTimeOffset.Parse((tspan1 + tspan2).ToString)
-                        Return datetmp3.ToString("HH:mm:ss:fff").Trim(" "c)
+                        Return datetmp3.ToString("HH:mm:ss,fff").Trim(" "c)
                     End If
                 ElseIf IsMinus = True Then
                     ' Mirrors the plus branch: the cue is reduced by the offset and, when
@@ -310,10 +310,10 @@ Public Class EasySubtitlesJoiner
                     If NewSubtoJoin > 0 Then
                         Dim tspan3 As New TimeSpan(0, Val(GetMaskedText.Substring(0, 2)), Val(GetMaskedText.Substring(3, 2)), Val(GetMaskedText.Substring(6, 2)), Val(GetMaskedText.Substring(9, 3)))
                         Dim datetmp3 As DateTimeOffset = DateTimeOffset.Parse((tspan1 + tspan2 + tspan3).ToString)
-                        Return datetmp3.ToString("HH:mm:ss:fff").Trim(" "c)
+                        Return datetmp3.ToString("HH:mm:ss,fff").Trim(" "c)
                     Else
                         Dim datetmp3 As DateTimeOffset = DateTimeOffset.Parse((tspan1 + tspan2).ToString)
-                        Return datetmp3.ToString("HH:mm:ss:fff").Trim(" "c)
+                        Return datetmp3.ToString("HH:mm:ss,fff").Trim(" "c)
                     End If
                 End If
             End If
@@ -722,7 +722,7 @@ Public Class EasySubtitlesJoiner
                 If _regexTimeCodes.IsMatch(line) Or _regexTimeCodes2.IsMatch(line) Then
                     If _regexTime.Match(line).Success Then
                         If FirstTime = 0 Then
-                            StartTime = _regexTime.Match(line).Value.Replace("-->", "").Trim(" "c)
+                            StartTime = line.Substring(0, line.IndexOf("-->")).Trim(" "c)
                             FirstTime += 1
                         End If
                         EndTime = _regexTime.Match(line).Value.Replace("-->", "").Trim(" "c)
@@ -805,12 +805,12 @@ Public Class EasySubtitlesJoiner
                 If d11 = "Invalid Time!" Then
                     d11 = "Invalid Time!"
                     EndTime11 = "Invalid Time!"
-                    AddToListView(filepath, d11, EndTime11, Numbers)
+                    AddToListView(filepath, d11, EndTime11, Numbers - CombineNumbers())
                     Exit Sub
                 End If
                 System.Windows.Forms.Application.DoEvents()
             Next
-            AddToListView(filepath, d11, EndTime11, Numbers)
+            AddToListView(filepath, d11, EndTime11, Numbers - CombineNumbers())
             TextBox_SubTexts.Text = TextBox_SubTexts.Text & vbCrLf & FullNewText
             NewSubtoJoin = NewSubtoJoin + 1
         End If
