@@ -146,8 +146,8 @@ Public Class EasySubtitlesJoiner
                                     convertedProcess.StartInfo.UseShellExecute = False
                                     convertedProcess.StartInfo.CreateNoWindow = True
                                     convertedProcess.Start()
-                                    convertedProcess.BeginOutputReadLine()
                                     AddHandler convertedProcess.OutputDataReceived, AddressOf fileProcessOutputDataReceived
+                                    convertedProcess.BeginOutputReadLine()
                                     convertedProcess.StartInfo.RedirectStandardInput = True
                                     convertedProcess.WaitForExit()
                                     Me.Cursor = Cursors.Default
@@ -158,12 +158,11 @@ Public Class EasySubtitlesJoiner
                                     End Try
                                     If Converted = True Then
                                         Dim collection As System.Collections.ObjectModel.ReadOnlyCollection(Of String)
-                                        ' The converted file is found as the first .srt in the
-                                        ' source folder whose name contains the source base name;
-                                        ' only that one is queued.
+                                        ' The converted file is the .srt in the source folder
+                                        ' with the source base name; only that one is queued.
                                         collection = My.Computer.FileSystem.GetFiles(Path.GetDirectoryName(filename), FileIO.SearchOption.SearchTopLevelOnly, "*.srt")
                                         For Each element As String In collection
-                                            If Path.GetFileName(element).Contains(Path.GetFileNameWithoutExtension(filename)) Then
+                                            If Path.GetFileNameWithoutExtension(element).Equals(Path.GetFileNameWithoutExtension(filename), StringComparison.OrdinalIgnoreCase) Then
                                                 If File.Exists(element) Then
                                                     Dropped.Add(element)
                                                     Exit For
@@ -179,6 +178,7 @@ Public Class EasySubtitlesJoiner
                                 Catch ex As Exception
                                     MsgBox("Cannot convert file!", MsgBoxStyle.Critical + MsgBoxStyle.MsgBoxSetForeground, "Error!")
                                     Me.Close()
+                                    Exit Sub
                                 End Try
                             End If
                         Else
@@ -385,8 +385,8 @@ Public Class EasySubtitlesJoiner
                                 convertedProcess.StartInfo.UseShellExecute = False
                                 convertedProcess.StartInfo.CreateNoWindow = True
                                 convertedProcess.Start()
-                                convertedProcess.BeginOutputReadLine()
                                 AddHandler convertedProcess.OutputDataReceived, AddressOf fileProcessOutputDataReceived
+                                convertedProcess.BeginOutputReadLine()
                                 convertedProcess.StartInfo.RedirectStandardInput = True
                                 convertedProcess.WaitForExit()
                                 Try
@@ -437,8 +437,8 @@ Public Class EasySubtitlesJoiner
             convertedProcess.StartInfo.UseShellExecute = False
             convertedProcess.StartInfo.CreateNoWindow = True
             convertedProcess.Start()
-            convertedProcess.BeginOutputReadLine()
             AddHandler convertedProcess.OutputDataReceived, AddressOf fileProcessOutputDataReceived
+            convertedProcess.BeginOutputReadLine()
             convertedProcess.StartInfo.RedirectStandardInput = True
             convertedProcess.WaitForExit()
             Try
@@ -464,11 +464,12 @@ Public Class EasySubtitlesJoiner
 
     ''' <summary>
     ''' Files are joined in queue order; each one's shift depends on the row added just before it.
+    ''' The controls are read and changed on the form's own thread.
     ''' </summary>
     Private Sub BackgroundWorker1_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
-        DisableControls()
+        Me.Invoke(New MethodInvoker(AddressOf DisableControls))
         For index As Integer = 0 To Dropped.Count - 1 Step 1
-            GetTimes(Dropped(index).ToString)
+            Me.Invoke(New Action(Of String)(AddressOf GetTimes), Dropped(index).ToString)
         Next
     End Sub
     ''' <summary>

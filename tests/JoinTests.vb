@@ -4,6 +4,8 @@ Public Class JoinTests
         Ui.Run(Sub()
                    Dim folder As String = Ui.NewFolder("join")
                    Dim form = Ui.MainForm()
+                   Dim threads As New List(Of Integer)
+                   AddHandler form.TextBox_SubTexts.TextChanged, Sub() threads.Add(Threading.Thread.CurrentThread.ManagedThreadId)
                    Ui.Drop(form, Ui.Srt(folder, "a.srt", "00:00:01,000 --> 00:00:02,500", "00:00:03,000 --> 00:00:04,000"),
                            Ui.Srt(folder, "b.srt", "00:00:00,500 --> 00:00:01,200", "00:00:02,000 --> 00:00:03,000"),
                            Ui.Srt(folder, "c.srt", "00:00:01,000 --> 00:00:02,000", "00:00:03,000 --> 00:00:04,000"))
@@ -13,6 +15,8 @@ Public Class JoinTests
                                  "5", "00:00:08,000 --> 00:00:09,000", "6", "00:00:10,000 --> 00:00:11,000"},
                                 form.TextBox_SubTexts.Lines.Where(Function(line) line <> "" AndAlso Not line.StartsWith("Line")))
                    Assert.True(form.Button_Save.Enabled)
+                   ' The join changes the form's controls on the form's own thread.
+                   Assert.Equal({Threading.Thread.CurrentThread.ManagedThreadId}, threads.Distinct())
                End Sub)
     End Sub
 
@@ -22,8 +26,12 @@ Public Class JoinTests
                    Dim folder As String = Ui.NewFolder("convert")
                    Dim first As String = Ui.Srt(folder, "first.srt", "00:00:01,000 --> 00:00:02,000")
                    Dim clip As String = Ui.NewFolder("convert/clip")
-                   ' An older .srt beside it, whose path holds the clip's name too.
+                   ' An older .srt beside it, whose path holds the clip's name too, and older ones whose
+                   ' names hold it, so that one of them most likely comes first in the folder's listing.
                    Ui.Srt(clip, "a.srt", "00:00:09,000 --> 00:00:10,000")
+                   For index As Integer = 1 To 20
+                       Ui.Srt(clip, "clip " & index & ".srt", "00:00:09,000 --> 00:00:10,000")
+                   Next
                    File.WriteAllText(Path.Combine(clip, "clip.vtt"), "WEBVTT" & vbLf & vbLf & "00:01.000 --> 00:02.500" & vbLf & "Hello" & vbLf)
                    File.WriteAllText(Path.Combine(folder, "empty.vtt"), "WEBVTT" & vbLf & vbLf & "no cues" & vbLf)
                    Dim form = Ui.MainForm()

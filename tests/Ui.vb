@@ -28,9 +28,13 @@ Module Ui
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
 
-    ''' <summary>The main form as the program makes it, behind the startup check.</summary>
+    ''' <summary>
+    ''' The main form as the program makes it, behind the startup check: its window is made, as the
+    ''' join marshals to it, but it is not shown, so Load does not run.
+    ''' </summary>
     Function MainForm() As Global.EasySubtitlesJoiner.EasySubtitlesJoiner
         Dim form = Global.EasySubtitlesJoiner.My.MyProject.Forms.EasySubtitlesJoiner
+        Assert.NotEqual(IntPtr.Zero, form.Handle)
         form.ComboBox_Encoding.Text = "Default"
         form.ComboBox_Format.Text = "SubRip (*.srt)"
         Return form
