@@ -355,8 +355,8 @@ Public Class EasySubtitlesJoiner
                         ' Converter format name is the list text without "(*.ext)" and spaces.
                         ' Example: "Advanced Sub Station Alpha (*.ass)" gives
                         ' "AdvancedSubStationAlpha".
-                        Dim androidsetout As String = ComboBox_Format.Text
-                        androidsetout = Regex.Replace(androidsetout, "[(](\*.+)$|\s+", "", RegexOptions.IgnoreCase)
+                        Dim outputFormat As String = ComboBox_Format.Text
+                        outputFormat = Regex.Replace(outputFormat, "[(](\*.+)$|\s+", "", RegexOptions.IgnoreCase)
                         ' GetExtension on "Name (*.ass)" returns ".ass)", so the trailing ")" is
                         ' removed to get ".ass".
                         .FileName = Path.GetFileNameWithoutExtension(ListView1.Items(0).Text) + "_Joined" + Path.GetExtension(ComboBox_Format.Text).Replace(")", "")
@@ -379,7 +379,7 @@ Public Class EasySubtitlesJoiner
                                 My.Computer.FileSystem.WriteAllText(GetTempFile, TextBox_SubTexts.Text, False, GetEncoding)
                                 Dim convertedProcess As New Process
                                 convertedProcess.StartInfo.FileName = My.Computer.FileSystem.SpecialDirectories.Temp & "\SubtitleEdit.exe"
-                                convertedProcess.StartInfo.Arguments = ("/convert """ & GetTempFile & """ " & androidsetout & "  /overwrite").Replace("\", "\\")
+                                convertedProcess.StartInfo.Arguments = ("/convert """ & GetTempFile & """ " & outputFormat & "  /overwrite").Replace("\", "\\")
                                 convertedProcess.StartInfo.WorkingDirectory = My.Computer.FileSystem.SpecialDirectories.Temp
                                 convertedProcess.StartInfo.RedirectStandardOutput = True
                                 convertedProcess.StartInfo.UseShellExecute = False
