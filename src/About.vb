@@ -11,7 +11,7 @@ Public Class About
         Try
             Process.Start("https://homepage.example/")
         Catch ex As Exception
-            MsgBox(ex.Message, CType(262144, MsgBoxStyle), "Error Openning URL")
+            MsgBox(ex.Message, MsgBoxStyle.MsgBoxSetForeground, "Error Openning URL")
         End Try
     End Sub
 End Class

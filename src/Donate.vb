@@ -11,7 +11,7 @@ Public Class Donate
         Try
             Process.Start("https://homepage.example/")
         Catch ex As Exception
-            MsgBox(ex.Message, CType(262144, MsgBoxStyle), "Error Openning URL")
+            MsgBox(ex.Message, MsgBoxStyle.MsgBoxSetForeground, "Error Openning URL")
         End Try
     End Sub
 
@@ -25,7 +25,7 @@ Public Class Donate
                    ControlChars.NewLine + _
                    "If you want to donate and this error appeared" + ControlChars.NewLine + _
                    "Please send the amount you like to author@mail.example", _
-                 CType(262144, MsgBoxStyle), "Error Openning URL")
+                 MsgBoxStyle.MsgBoxSetForeground, "Error Openning URL")
         End Try
 
     End Sub
