@@ -271,8 +271,7 @@ Public Class EasySubtitlesJoiner
                 Dim tspan1 As New TimeSpan(0, h1, m1, s1, ms1)
                 Dim tspan2 As New TimeSpan(0, h2, m2, s2, ms2)
                 Dim datetmp3 As DateTimeOffset = DateTimeOffset.Parse((tspan1 + tspan2).ToString)
-                Dim GetFromSpan As String = datetmp3.ToString("HH:mm:ss,fff").Trim(" "c)
-                Return GetFromSpan
+                Return datetmp3.ToString("HH:mm:ss,fff").Trim(" "c)
             Else
                 Dim h11 As Integer = Val(ListView1.Items(NewSubtoJoin).SubItems(2).Text.Trim(" "c).Substring(0, 2))
                 Dim m11 As Integer = Val(ListView1.Items(NewSubtoJoin).SubItems(2).Text.Trim(" "c).Substring(3, 2))
